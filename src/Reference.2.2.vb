@@ -24,7 +24,7 @@ Public Class DecisionSI
     
     ''' <summary>
     ''' Url is not set here. Call DecisionSISetURL or h before any call; both assign the same
-    ''' endpoint.
+    ''' endpoint while the NgcsServicesUrl setting keeps its default.
     ''' </summary>
     Public Sub New()
         MyBase.New
@@ -40,7 +40,7 @@ Public Class DecisionSI
         ' Any exception from assigning Url is discarded, so the caller gets no signal that the
         ' endpoint was not set.
         Try
-            Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/DecisionSI.as"& _ 
+            Me.Url = My.Settings.NgcsServicesUrl & "DecisionSI.as"& _ 
                 "mx"
         Catch ex As Exception
         End Try

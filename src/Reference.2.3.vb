@@ -35,7 +35,7 @@ Public Class PleasListSI
     End Sub
     
     Public Sub PleasListSISetURL()
-        Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/PleasListSI.asmx"
+        Me.Url = My.Settings.NgcsServicesUrl & "PleasListSI.asmx"
     End Sub
     
     '''<remarks/>

@@ -26,7 +26,8 @@ Partial Public Class CasePartiesSI
     End Sub
     
     ''' <summary>
-    ''' Sets the same endpoint as CasePartiesSISetURL.
+    ''' Sets the fixed endpoint, which CasePartiesSISetURL also sets while the NgcsServicesUrl
+    ''' setting keeps its default.
     ''' </summary>
     Public Sub f()
         Try
@@ -44,7 +45,7 @@ Partial Public Class CasePartiesSI
             '===================================================================================================
             ' "CaseParty" Change URL here
             '===================================================================================================
-            Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/CasePartiesSI.asmx" '<----- Define URL
+            Me.Url = My.Settings.NgcsServicesUrl & "CasePartiesSI.asmx" '<----- Define URL
             '===================================================================================================
             ' "CaseParty" Change URL here
             '===================================================================================================

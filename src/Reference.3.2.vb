@@ -40,7 +40,7 @@ Public Class PowerOfAttorneySI
     End Sub
     
     Public Sub PowerOfAttorneySISetURL()
-        Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/PowerOfAttorneySI.asmx"
+        Me.Url = My.Settings.NgcsServicesUrl & "PowerOfAttorneySI.asmx"
     End Sub
     
     '''<remarks/>

@@ -22,7 +22,7 @@ Public Class DocumentSI
     
     ''' <summary>
     ''' Url is not set here. Call DocumentSISetURL or i before any call; both assign the same
-    ''' endpoint.
+    ''' endpoint while the NgcsServicesUrl setting keeps its default.
     ''' </summary>
     Public Sub New()
         MyBase.New
@@ -32,7 +32,7 @@ Public Class DocumentSI
             "mx"
     End Sub
     Public Sub DocumentSISetURL()
-        Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/DocumentSI.as"& _ 
+        Me.Url = My.Settings.NgcsServicesUrl & "DocumentSI.as"& _ 
             "mx"
     End Sub
     

@@ -39,7 +39,7 @@ Public Class MeetingSI
     
     Public Sub MeetingSISetURL()
         Try
-            Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/MeetingSI.asmx"
+            Me.Url = My.Settings.NgcsServicesUrl & "MeetingSI.asmx"
         Catch ex As Exception
         
         End Try

@@ -24,7 +24,7 @@ Public Class CaseSubmissionSI
     
     ''' <summary>
     ''' Url is not set here. Call CaseSubmissionSISetURL or g before any call; both assign the
-    ''' same endpoint.
+    ''' same endpoint while the NgcsServicesUrl setting keeps its default.
     ''' </summary>
     Public Sub New()
         MyBase.New
@@ -34,7 +34,7 @@ Public Class CaseSubmissionSI
             "SI.asmx"
     End Sub
     Public Sub CaseSubmissionSISetURL()
-        Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/CaseSubmission"& _ 
+        Me.Url = My.Settings.NgcsServicesUrl & "CaseSubmission"& _ 
             "SI.asmx"
     End Sub
     

@@ -38,14 +38,15 @@ Public Class FinancialSI
     
     '''<remarks/>
     Public Sub ResetUrl()
-        ' ResetUrl and FinancialSISetURL write the same fixed endpoint. Calling either one
+        ' ResetUrl writes the fixed endpoint, FinancialSISetURL the one under the NgcsServicesUrl
+        ' setting, the same while that setting keeps its default. Calling either one
         ' discards any Url the caller assigned.
         Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/FinancialSI.asmx"
     End Sub
     
     '''<remarks/>
     Public Sub FinancialSISetURL()
-        Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/FinancialSI.asmx"
+        Me.Url = My.Settings.NgcsServicesUrl & "FinancialSI.asmx"
     End Sub
     
     '''<remarks/>
@@ -342,7 +343,7 @@ Public Class MotionSI
     
     '''<remarks/>
     Public Sub MotionSISetURL()
-        Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/MotionSI.asmx"
+        Me.Url = My.Settings.NgcsServicesUrl & "MotionSI.asmx"
     End Sub
     
     '''<remarks/>
@@ -445,7 +446,7 @@ Public Class OptionalSubmissionsSI
     
     '''<remarks/>
     Public Sub OptionalSubmissionsSISetURL()
-        Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/OptionalSubmissionsSI.asmx"
+        Me.Url = My.Settings.NgcsServicesUrl & "OptionalSubmissionsSI.asmx"
     End Sub
     
     '''<remarks/>

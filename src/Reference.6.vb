@@ -50,12 +50,12 @@ Public Class PartiesPoolSI
         MyBase.New
         ' Unlike the other clients in this namespace, this constructor sets the endpoint
         ' itself, so a new instance can call the service at once. PartiesPoolSISetURL puts
-        ' back the same address after Url has been changed.
+        ' back the address under the NgcsServicesUrl setting after Url has been changed.
         Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/PartiesPoolSI.asmx"
     End Sub
     
     Public Sub PartiesPoolSISetURL()
-        Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/PartiesPoolSI.asmx"
+        Me.Url = My.Settings.NgcsServicesUrl & "PartiesPoolSI.asmx"
     End Sub
     
     '''<remarks/>

@@ -21,7 +21,7 @@ Public Class SystemTableSI
     End Sub
 
     Public Sub SystemTableSISetURL()
-        Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/SystemTableSI.asmx"
+        Me.Url = My.Settings.NgcsServicesUrl & "SystemTableSI.asmx"
     End Sub
 
     Public Event GetSystemTableCompleted As GetSystemTableCompletedEventHandler

@@ -26,7 +26,8 @@ Partial Public Class CaseSI
     End Sub
     
     ''' <summary>
-    ''' Sets the same endpoint as CaseSISetURL.
+    ''' Sets the fixed endpoint, which CaseSISetURL also sets while the NgcsServicesUrl setting
+    ''' keeps its default.
     ''' </summary>
     Public Sub d()
         
@@ -39,7 +40,7 @@ Partial Public Class CaseSI
         '===================================================================================================
         ' "CaseSI" Change URL here
         '===================================================================================================
-        Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/CaseSI.asmx" '<----- Define URL
+        Me.Url = My.Settings.NgcsServicesUrl & "CaseSI.asmx" '<----- Define URL
         '===================================================================================================
         ' "CaseSI" Change URL here
         '===================================================================================================
