@@ -46,7 +46,7 @@ Public Class NgcsDispacher
         Me.certificate = New X509Certificate2
 
         Try
-            certificate.Import(pathName)
+            Me.certificate = New X509Certificate2(pathName)
             b = True
         Catch ex As Exception
             b = False
@@ -68,7 +68,7 @@ Public Class NgcsDispacher
 
         Dim bytes As Byte() = certificate.Export(X509ContentType.Pfx, "PFX_PASSWORD_PLACEHOLDER")
 
-        Dim xCert As New X509Certificate(bytes)
+        Dim xCert As New X509Certificate(bytes, "PFX_PASSWORD_PLACEHOLDER")
 
         Dim data As String = xCert.ToString(True)
         Console.WriteLine(data)
@@ -98,7 +98,7 @@ Public Class NgcsDispacher
         Dim cFileStr As FileStream
         Dim cbytFile() As Byte
         cFileStr = New FileStream(FullPDFPath, IO.FileMode.Open)
-        ReDim cbytFile(cFileStr.Length)
+        ReDim cbytFile(cFileStr.Length - 1)
         cFileStr.Read(cbytFile, 0, cFileStr.Length)
         cFileStr.Close()
 
@@ -155,7 +155,7 @@ Public Class NgcsDispacher
             Dim cFileStr2 As FileStream
             Dim cbytFile2() As Byte
             cFileStr2 = New FileStream(FullPDFPath, IO.FileMode.Open)
-            ReDim cbytFile2(cFileStr2.Length)
+            ReDim cbytFile2(cFileStr2.Length - 1)
             cFileStr2.Read(cbytFile2, 0, cFileStr2.Length)
             cFileStr2.Close()
 
@@ -260,7 +260,7 @@ Public Class NgcsDispacher
         Dim cFileStr As FileStream
         Dim cbytFile() As Byte
         cFileStr = New FileStream(FullPDFPath, IO.FileMode.Open)
-        ReDim cbytFile(cFileStr.Length)
+        ReDim cbytFile(cFileStr.Length - 1)
         cFileStr.Read(cbytFile, 0, cFileStr.Length)
         cFileStr.Close()
 
@@ -317,7 +317,7 @@ Public Class NgcsDispacher
             Dim cFileStr2 As FileStream
             Dim cbytFile2() As Byte
             cFileStr2 = New FileStream(FullPDFPath, IO.FileMode.Open)
-            ReDim cbytFile2(cFileStr2.Length)
+            ReDim cbytFile2(cFileStr2.Length - 1)
             cFileStr2.Read(cbytFile2, 0, cFileStr2.Length)
             cFileStr2.Close()
 
