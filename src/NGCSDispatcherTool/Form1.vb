@@ -210,6 +210,7 @@ Public Class Form1
             ' If this throws, the assignment does not happen, so the instance made in the
             ' constructor stays in the field while the box shows the error.
             ngcsDispatcher = New NgcsDispacher()
+            ngcsDispatcher.NCCTools("000000000")
         Catch ex As Exception
             initErrorMessage = "Certificate Error: " & ex.Message
 
