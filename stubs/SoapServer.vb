@@ -64,7 +64,9 @@ Public Module SoapServer
                                 New XElement(request.Name.Namespace + (operation & "Result"), result))
         Catch ex As Exception
             context.Response.StatusCode = 500
-            body = New XElement(Soap + "Fault", New XElement("faultcode", "soap:Client"), New XElement("faultstring", ex.Message))
+            ' The detail element marks a fault of the body; without it the client reports a header fault.
+            body = New XElement(Soap + "Fault", New XElement("faultcode", "soap:Client"),
+                                New XElement("faultstring", ex.Message), New XElement("detail"))
         End Try
         Dim envelope As New XElement(Soap + "Envelope", New XAttribute(XNamespace.Xmlns + "soap", Soap.NamespaceName),
                                      New XElement(Soap + "Body", body))
