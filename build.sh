@@ -8,5 +8,5 @@ if ! dpkg -s $packages >/dev/null 2>&1; then
   apt-get update
   DEBIAN_FRONTEND=noninteractive apt-get install -y $packages
 fi
-dotnet build -nologo -v q example/Example.vbproj
+# The tests reference the library, the stand-ins and the example, so one build makes all four.
 dotnet build -nologo -v q tests/LorroDor.Tests.vbproj
