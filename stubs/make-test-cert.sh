@@ -9,8 +9,13 @@ dir=${1:-.}
 work=$(mktemp -d)
 trap 'rm -rf "$work"' EXIT
 pfx="$dir/C:\\masig\\psd\\test.pfx"
-openssl req -x509 -newkey rsa:2048 -nodes -days 365 -subj "/CN=Test Lawyer ID_000000000" \
-  -keyout "$work/key.pem" -out "$work/cert.pem" 2>/dev/null
+# Mono's store hands out no key whose private numbers fall short of their full length (D that of
+# the modulus, P, Q, DP, DQ and InverseQ half of it), and OpenSSL makes such keys now and then:
+# keys are made until the lengths that openssl prints are all full.
+until openssl genrsa -traditional -out "$work/key.pem" 2048 2>/dev/null &&
+  [ "$(openssl asn1parse -in "$work/key.pem" | awk -F: '/INTEGER/ { v = $NF; sub(/^00/, "", v); printf "%d ", length(v) / 2 }')" = \
+    "0 256 3 256 128 128 128 128 128 " ]; do :; done
+openssl req -x509 -new -key "$work/key.pem" -days 365 -subj "/CN=Test Lawyer ID_000000000" -out "$work/cert.pem"
 openssl x509 -in "$work/cert.pem" -outform der -out "$dir/c:\\masig\\000000000.cer"
 # Mono reads PKCS#12 files sealed with 3DES and a SHA-1 MAC.
 openssl pkcs12 -export -inkey "$work/key.pem" -in "$work/cert.pem" -out "$pfx" -passout pass: \
