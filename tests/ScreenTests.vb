@@ -119,6 +119,14 @@ Public Class ScreenTests
 
         Find(Of Button)(form, "btnWSCall").PerformClick()
         Assert.Contains("<Operation>GetProcessList</Operation>", Find(Of TextBox)(form, "txtWSResult").Text)
+
+        ' From a folder without the samples, choosing a method shows the missing file.
+        Directory.SetCurrentDirectory(Directory.CreateDirectory("elsewhere").FullName)
+        Try
+            Assert.Contains("GetDecisionList.xml", MessagesOf(Sub() methods.SelectedIndex = 0).Single())
+        Finally
+            Directory.SetCurrentDirectory("..")
+        End Try
     End Sub
 
     <Fact>

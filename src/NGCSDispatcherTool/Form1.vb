@@ -245,13 +245,17 @@ Public Class Form1
     Private Sub cbxWSMethods_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbxWSMethods.SelectedIndexChanged
         Dim method As WebServiceMethod = TryCast(CType(sender, ComboBox).SelectedItem, WebServiceMethod)
         txtWSParam.Clear()
-        ' A method without a sample file starts with an empty request.
-        If Not String.IsNullOrEmpty(method.MethodXMLPath) Then
-            ' A relative file name resolves against the process working directory, so the sample
-            ' files must be found there.
-            Dim xmlDoc = XDocument.Load(method.MethodXMLPath)
-            txtWSParam.Text = xmlDoc.ToString()
-        End If
+        Try
+            ' A method without a sample file starts with an empty request.
+            If Not String.IsNullOrEmpty(method.MethodXMLPath) Then
+                ' A relative file name resolves against the process working directory, so the sample
+                ' files must be found there.
+                Dim xmlDoc = XDocument.Load(method.MethodXMLPath)
+                txtWSParam.Text = xmlDoc.ToString()
+            End If
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
     End Sub
 
     ''' <summary>
