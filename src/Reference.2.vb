@@ -72,7 +72,7 @@ Partial Public Class CasePartiesSI
             Return DirectCast(results(0), String)
             
         Catch ex As Exception
-            
+            Throw
         End Try
         
     End Function
@@ -88,7 +88,7 @@ Partial Public Class CasePartiesSI
             Return Me.BeginInvoke("GetCaseParties", New Object() {message}, callback, asyncState)
             
         Catch ex As Exception
-            
+            Throw
         End Try
         
     End Function
@@ -100,7 +100,7 @@ Partial Public Class CasePartiesSI
             Return results(0).ToString()
             
         Catch ex As Exception
-            
+            Throw
         End Try
         
     End Function
@@ -111,7 +111,7 @@ Partial Public Class CasePartiesSI
             Me.GetCasePartiesAsync(message, Nothing)
             
         Catch ex As Exception
-            
+            Throw
         End Try
         
     End Sub
@@ -128,7 +128,7 @@ Partial Public Class CasePartiesSI
             Me.InvokeAsync("GetCaseParties", New Object() {message}, Me.GetCasePartiesOperationCompleted, userState)
             
         Catch ex As Exception
-            
+            Throw
         End Try
         
     End Sub
@@ -142,7 +142,7 @@ Partial Public Class CasePartiesSI
             RaiseEvent GetCasePartiesCompleted(Me, New GetCasePartiesCompletedEventArgs(invokeArgs.Results, invokeArgs.Error, invokeArgs.Cancelled, invokeArgs.UserState))
             
         Catch ex As Exception
-            
+            Throw
         End Try
         
     End Sub
@@ -187,7 +187,7 @@ Partial Public Class GetCasePartiesCompletedEventArgs
                 Return DirectCast(Me.results(0), String)
                 
             Catch ex As Exception
-                
+                Throw
             End Try
             
         End Get

@@ -62,11 +62,21 @@ Public Class DispatcherTests
     End Sub
 
     <Fact>
-    Public Sub ARefusedRequestThrowsFromCreateCaseAndEmptiesGetCaseParties()
+    Public Sub ARefusedRequestThrowsFromCreateCaseAndFromEveryFormOfGetCaseParties()
         Dim refused = Assert.Throws(Of SoapException)(Sub() Dispatcher().createCase("not xml", "case.xml"))
         Assert.Contains("Data at the root level is invalid", refused.Message)
+        Assert.Throws(Of SoapException)(Sub() Dispatcher().getCaseParties("not xml", "parties.xml"))
 
-        Assert.Equal("", Dispatcher().getCaseParties("not xml", "parties.xml"))
+        Dim parties As New LorroDor.CasePartiesSI()
+        Assert.Throws(Of InvalidOperationException)(Sub() parties.BeginGetCaseParties(Request, Nothing, Nothing))
+        parties.CasePartiesSISetURL()
+        Dim started As IAsyncResult = parties.BeginGetCaseParties("not xml", Nothing, Nothing)
+        Assert.Throws(Of SoapException)(Sub() parties.EndGetCaseParties(started))
+        Dim completed As New Threading.Tasks.TaskCompletionSource(Of LorroDor.GetCasePartiesCompletedEventArgs)
+        AddHandler parties.GetCasePartiesCompleted, Sub(sender, e) completed.SetResult(e)
+        parties.GetCasePartiesAsync("not xml")
+        Dim raised = Assert.Throws(Of Reflection.TargetInvocationException)(Function() completed.Task.Result.Result)
+        Assert.IsType(Of SoapException)(raised.InnerException)
     End Sub
 
     <Fact>
