@@ -95,6 +95,12 @@ Public Class DispatcherTests
         Assert.Equal("", dispatcher.NCCTools("000000000"))
 
         Assert.Contains("<Operation>CreateCase</Operation>", dispatcher.createCase(Request, "case.xml"))
+
+        ' A lawyer whose card is not in the store: no certificate is left for the calls.
+        Dim result As String = Nothing
+        Assert.Equal({"Certificate Error: The X.509 certificate could not be found."}, MessagesOf(Sub() result = dispatcher.NCCTools("111111111")))
+        Assert.Equal("Error", result)
+        Assert.Throws(Of ArgumentNullException)(Sub() dispatcher.createCase(Request, "case.xml"))
     End Sub
 
     <Fact>
@@ -132,18 +138,13 @@ Public Class DispatcherTests
     End Sub
 
     <Fact>
-    Public Sub FindCertWithNoCertificateThatCanSignWritesNoEnvelopeAndPrintsTheError()
+    Public Sub FindCertForALawyerWhoseCardIsNotInTheStoreReturnsErrorAndLeavesNoFile()
         File.WriteAllText("unsigned.pdf", "a document")
-        ' The example runs as a user whose store is empty, as with the card taken out.
-        Dim start As New ProcessStartInfo("mono", "example.exe 000000000 FindCert 000000000 unsigned.pdf unsigned.xml unsigned pdf") With {
-            .UseShellExecute = False, .RedirectStandardOutput = True}
-        start.EnvironmentVariables("XDG_CONFIG_HOME") = Directory.CreateDirectory("no-card").FullName
-        Dim example As Process = Process.Start(start)
-        Dim output As String = example.StandardOutput.ReadToEnd()
-        example.WaitForExit()
+        Dim result As Object = Nothing
 
-        Assert.Contains("The X.509 certificate could not be found.", output)
-        Assert.DoesNotContain("DocumentEnvelope", File.ReadAllText("unsigned.xml"))
+        Assert.Contains("The X.509 certificate could not be found.", Printed(Sub() result = Dispatcher().FindCert("111111111", "unsigned.pdf", "unsigned.xml", "unsigned", "pdf")))
+        Assert.Equal("Error", result)
+        Assert.False(File.Exists("unsigned.xml"))
     End Sub
 
     <Fact>

@@ -20,6 +20,7 @@ Public Class NgcsDispacher
             Dim store As X509Store = New X509Store(StoreName.My, StoreLocation.CurrentUser)
             store.Open(OpenFlags.ReadOnly)
             Dim n As Integer = store.Certificates.Count
+            Me.certificate = Nothing
             For i = 0 To n - 1
                 Me.certificate = store.Certificates(i)
                 Me.lawyerPersonalID = certificate.Subject.Substring(certificate.Subject.IndexOf("ID_") + 3, 9)
@@ -30,8 +31,12 @@ Public Class NgcsDispacher
                         Exit For
                     End If
                 End If
+                Me.certificate = Nothing
             Next
             store.Close()
+            If certificate Is Nothing Then
+                Throw New CryptographicException("The X.509 certificate could not be found.")
+            End If
             Return ""
         Catch ex As Exception
             MsgBox("Certificate Error: " + ex.Message)
@@ -107,6 +112,7 @@ Public Class NgcsDispacher
         Try
             For Each cert As X509Certificate2 In cCerts
                 Try
+                    If cert.Subject.Substring(cert.Subject.IndexOf("ID_") + 3, 9) <> lawerID Then Continue For
                     crtptdprov = cert.PrivateKey
                     bytToSign = System.Text.Encoding.Default.GetBytes(strToSign)
                     signature = crtptdprov.SignData(bytToSign, New SHA1Managed)
@@ -210,7 +216,7 @@ Public Class NgcsDispacher
             'DocumentCreationDate
             cxmlTextWriter.WriteStartElement("DocumentCreationDate")
             cxmlTextWriter.WriteAttributeString("xmlns", "")
-            cxmlTextWriter.WriteString(Now.ToString("yyyy'-'MM'-'dd'T'HH':'mm':'ss'+03:00'"))
+            cxmlTextWriter.WriteString(Now.ToString("yyyy'-'MM'-'dd'T'HH':'mm':'sszzz"))
             cxmlTextWriter.WriteEndElement()
             'DocumentContent
             cxmlTextWriter.WriteStartElement("DocumentContent")
@@ -234,6 +240,10 @@ Public Class NgcsDispacher
 
         Catch Ex As Exception
             Console.WriteLine(Ex.Message)
+            cxmlTextWriter.Close()
+            cStore.Close()
+            File.Delete(SignDocPath)
+            Return "Error"
         End Try
         Return Nothing
     End Function
@@ -269,6 +279,7 @@ Public Class NgcsDispacher
         Try
             For Each cert As X509Certificate2 In cCerts
                 Try
+                    If cert.Subject.Substring(cert.Subject.IndexOf("ID_") + 3, 9) <> lawerID Then Continue For
                     crtptdprov = cert.PrivateKey
                     bytToSign = System.Text.Encoding.Default.GetBytes(strToSign)
                     signature = crtptdprov.SignData(bytToSign, sha1Algorithm)
@@ -372,7 +383,7 @@ Public Class NgcsDispacher
             'DocumentCreationDate
             cxmlTextWriter.WriteStartElement("DocumentCreationDate")
             cxmlTextWriter.WriteAttributeString("xmlns", "")
-            cxmlTextWriter.WriteString(Now.ToString("yyyy'-'MM'-'dd'T'HH':'mm':'ss'+03:00'"))
+            cxmlTextWriter.WriteString(Now.ToString("yyyy'-'MM'-'dd'T'HH':'mm':'sszzz"))
             cxmlTextWriter.WriteEndElement()
             'DocumentContent
             cxmlTextWriter.WriteStartElement("DocumentContent")
@@ -396,6 +407,10 @@ Public Class NgcsDispacher
 
         Catch Ex As Exception
             Console.WriteLine(Ex.Message)
+            cxmlTextWriter.Close()
+            cStore.Close()
+            File.Delete(SignDocPath)
+            Return "Error"
         End Try
         Return Nothing
     End Function
