@@ -23,13 +23,13 @@ Public Class DecisionSI
     Private GetProcessListOperationCompleted As System.Threading.SendOrPostCallback
     
     ''' <summary>
-    ''' Url is not set here. Call DecisionSISetURL or h before any call; both assign the same
+    ''' Url is not set here. Call DecisionSISetURL or ResetUrl before any call; both assign the same
     ''' endpoint while the NgcsServicesUrl setting keeps its default.
     ''' </summary>
     Public Sub New()
         MyBase.New
     End Sub
-    Public Sub h()
+    Public Sub ResetUrl()
         Try
             Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/DecisionSI.as"& _ 
                 "mx"

@@ -20,17 +20,13 @@ Public Class PleasListSI
     
     '''<remarks/>
     Public Sub New()
-        ' The constructor sets no Url, so PleasListSI or PleasListSISetURL must run before any
+        ' The constructor sets no Url, so ResetUrl or PleasListSISetURL must run before any
         ' request.
         MyBase.New
         
     End Sub
     
-    ''' <summary>
-    ''' Although it shares the class name, this is an ordinary method and not a constructor. In
-    ''' Visual Basic only Sub New constructs, so New PleasListSI() does not run it.
-    ''' </summary>
-    Public Sub PleasListSI()
+    Public Sub ResetUrl()
         Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/PleasListSI.asmx"
     End Sub
     

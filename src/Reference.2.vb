@@ -18,7 +18,7 @@ Partial Public Class CasePartiesSI
     Private GetCasePartiesOperationCompleted As System.Threading.SendOrPostCallback
     
     ''' <summary>
-    ''' Url stays unset until CasePartiesSISetURL or f is called, and GetCaseParties needs one
+    ''' Url stays unset until CasePartiesSISetURL or ResetUrl is called, and GetCaseParties needs one
     ''' of them to have run first.
     ''' </summary>
     Public Sub New()
@@ -29,7 +29,7 @@ Partial Public Class CasePartiesSI
     ''' Sets the fixed endpoint, which CasePartiesSISetURL also sets while the NgcsServicesUrl
     ''' setting keeps its default.
     ''' </summary>
-    Public Sub f()
+    Public Sub ResetUrl()
         Try
             
             Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/CasePartiesSI.asmx" '<----- Define URL

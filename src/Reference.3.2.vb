@@ -26,16 +26,13 @@ Public Class PowerOfAttorneySI
     
     '''<remarks/>
     Public Sub New()
-        ' No Url is set here, so PowerOfAttorneySI or PowerOfAttorneySISetURL must be called
-        ' before any request.
+        ' No Url is set here, so ResetUrl or PowerOfAttorneySISetURL must be called before any
+        ' request.
         MyBase.New
         
     End Sub
     
-    ''' <summary>
-    ''' This is an ordinary method despite its name. New PowerOfAttorneySI() does not run it.
-    ''' </summary>
-    Public Sub PowerOfAttorneySI()
+    Public Sub ResetUrl()
         Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/PowerOfAttorneySI.asmx"
     End Sub
     

@@ -21,13 +21,13 @@ Public Class DocumentSI
     Private GetDocumentOperationCompleted As System.Threading.SendOrPostCallback
     
     ''' <summary>
-    ''' Url is not set here. Call DocumentSISetURL or i before any call; both assign the same
+    ''' Url is not set here. Call DocumentSISetURL or ResetUrl before any call; both assign the same
     ''' endpoint while the NgcsServicesUrl setting keeps its default.
     ''' </summary>
     Public Sub New()
         MyBase.New
     End Sub
-    Public Sub i()
+    Public Sub ResetUrl()
         Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/DocumentSI.as"& _ 
             "mx"
     End Sub

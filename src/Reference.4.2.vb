@@ -20,16 +20,13 @@ Public Class MeetingSI
     
     '''<remarks/>
     Public Sub New()
-        ' The constructor leaves Url unset, so MeetingSI or MeetingSISetURL must run before
+        ' The constructor leaves Url unset, so ResetUrl or MeetingSISetURL must run before
         ' GetSittingsByCaseID.
         MyBase.New
         
     End Sub
     
-    ''' <summary>
-    ''' This is an ordinary method and not a constructor. Only Sub New runs on New MeetingSI().
-    ''' </summary>
-    Public Sub MeetingSI()
+    Public Sub ResetUrl()
         Try
             Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/MeetingSI.asmx"
         Catch ex As Exception

@@ -23,13 +23,13 @@ Public Class CaseSubmissionSI
     Private GetCaseSubmissionOperationCompleted As System.Threading.SendOrPostCallback
     
     ''' <summary>
-    ''' Url is not set here. Call CaseSubmissionSISetURL or g before any call; both assign the
+    ''' Url is not set here. Call CaseSubmissionSISetURL or ResetUrl before any call; both assign the
     ''' same endpoint while the NgcsServicesUrl setting keeps its default.
     ''' </summary>
     Public Sub New()
         MyBase.New
     End Sub
-    Public Sub g()
+    Public Sub ResetUrl()
         Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/CaseSubmission"& _ 
             "SI.asmx"
     End Sub

@@ -16,7 +16,7 @@ Public Class SystemTableSI
         MyBase.New
     End Sub
 
-    Public Sub r()
+    Public Sub ResetUrl()
         Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/SystemTableSI.asmx"
     End Sub
 

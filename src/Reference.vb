@@ -18,7 +18,7 @@ Partial Public Class CaseSI
     Private CreateCaseOperationCompleted As System.Threading.SendOrPostCallback
     
     ''' <summary>
-    ''' The constructor leaves Url unset. CaseSISetURL or d must be called before CreateCase so
+    ''' The constructor leaves Url unset. CaseSISetURL or ResetUrl must be called before CreateCase so
     ''' that an endpoint is known.
     ''' </summary>
     Public Sub New()
@@ -29,7 +29,7 @@ Partial Public Class CaseSI
     ''' Sets the fixed endpoint, which CaseSISetURL also sets while the NgcsServicesUrl setting
     ''' keeps its default.
     ''' </summary>
-    Public Sub d()
+    Public Sub ResetUrl()
         
         Me.Url = "https://secure.court.gov.il/NGCS.SoftwareCompaniesInterfaces.SI/CaseSI.asmx" '<----- Define URL
         
