@@ -9,32 +9,6 @@ Imports System.Web.Services.Protocols
 Imports System.Xml.Serialization
 
 
-''' <summary>
-''' Holds the single string a GetOptionalSubmissions call returns. The constructor is Friend, so
-''' only this assembly creates it.
-''' </summary>
-<System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1"),  _
- System.Diagnostics.DebuggerStepThroughAttribute(),  _
- System.ComponentModel.DesignerCategoryAttribute("code")>  _
-Public Class GetOptionalSubmissionsCompletedEventArgs
-    Inherits System.ComponentModel.AsyncCompletedEventArgs
-    
-    Private results() As Object
-    
-    Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
-        MyBase.New(exception, cancelled, userState)
-        Me.results = results
-    End Sub
-    
-    '''<remarks/>
-    Public ReadOnly Property Result() As String
-        Get
-            Me.RaiseExceptionIfNecessary
-            Return CType(Me.results(0),String)
-        End Get
-    End Property
-End Class
-
 '''<remarks/>
 <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1"),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
