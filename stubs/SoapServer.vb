@@ -1,7 +1,8 @@
 ' Stand-in for the court's SOAP services (namespace http://tempuri.org/) and the law-office
 ' server's GetResponse (namespace NH.Server.SI), which can't be had here. It listens on
-' 127.0.0.1 only and answers every operation that the proxies in src/Reference*.vb call, in
-' document/literal wrapped form, with a reply built from the request it was sent.
+' 127.0.0.1 only and answers every operation that the proxies in src/*SI.vb and
+' src/ZalvinexSystemTableProduction call, in document/literal wrapped form, with a reply built
+' from the request it was sent.
 Imports System.Net
 
 Public Module SoapServer
