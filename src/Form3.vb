@@ -19,19 +19,19 @@ Public Class Form3
     ''' </summary>
     Private webServices As NGCSDispatcherTool.NgcsDTO
     Private Sub Form3_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim errorSting As String = String.Empty
+        Dim errorString As String = String.Empty
         Try
             ' Errors from the constructor or from NCCTools both land in the same catch and are
             ' reported with the certificate prefix.
             ngcsDispatcher = New NGCSDispatcherTool.NgcsDispacher()
             ngcsDispatcher.NCCTools("000000000")
         Catch ex As Exception
-            errorSting = "Certificate Error: " + ex.Message
+            errorString = "Certificate Error: " + ex.Message
         End Try
         ' On success the result box is left untouched. Only a failure writes to it.
-        If String.IsNullOrEmpty(errorSting) Then
+        If String.IsNullOrEmpty(errorString) Then
         Else
-            txtWSResult.Text = errorSting
+            txtWSResult.Text = errorString
         End If
     End Sub
 
