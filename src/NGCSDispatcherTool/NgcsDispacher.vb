@@ -12,7 +12,7 @@ Public Class NgcsDispacher
     Private certificateSN As String
     Private lawyerPersonalID As String
 
-#Region "Certifiacte"
+#Region "Certificate"
 
 
     Public Function NCCTools(lawerID As String) As String
@@ -83,7 +83,6 @@ Public Class NgcsDispacher
     End Sub
 
     Public Function FindCert(ByVal lawerID As String, FullPDFPath As String, SignDocPath As String, DocumentOriginNameWithoutExt As String, DocumentExtension As String)
-        Dim cNode As XmlNode
         Try
             If File.Exists(SignDocPath) Then
                 File.Delete(SignDocPath)
@@ -96,8 +95,8 @@ Public Class NgcsDispacher
         cStore.Open(OpenFlags.ReadOnly)
         Dim cCerts As X509Certificate2Collection = cStore.Certificates
         Dim mycert As X509Certificate2 = Nothing
-        Dim strToSign, sign As String
-        Dim crtptdprov As RSACryptoServiceProvider
+        Dim strToSign As String
+        Dim rsaProvider As RSACryptoServiceProvider
         Dim bytToSign(), signature() As Byte
 
         Dim cFileStr As FileStream
@@ -113,9 +112,9 @@ Public Class NgcsDispacher
             For Each cert As X509Certificate2 In cCerts
                 Try
                     If cert.Subject.Substring(cert.Subject.IndexOf("ID_") + 3, 9) <> lawerID Then Continue For
-                    crtptdprov = cert.PrivateKey
+                    rsaProvider = cert.PrivateKey
                     bytToSign = System.Text.Encoding.Default.GetBytes(strToSign)
-                    signature = crtptdprov.SignData(bytToSign, New SHA1Managed)
+                    signature = rsaProvider.SignData(bytToSign, New SHA1Managed)
                     mycert = cert
                     Exit For
                 Catch
@@ -169,10 +168,10 @@ Public Class NgcsDispacher
             strToSign2 = Convert.ToBase64String(cbytFile2)
 
             'sign
-            Dim crtptdprov2 As RSACryptoServiceProvider
-            crtptdprov2 = DirectCast(mycert.PrivateKey, RSACryptoServiceProvider)
+            Dim rsaProvider2 As RSACryptoServiceProvider
+            rsaProvider2 = DirectCast(mycert.PrivateKey, RSACryptoServiceProvider)
             Dim bytToSign2 = System.Text.Encoding.Default.GetBytes(strToSign2)
-            Dim signature2 = crtptdprov2.SignData(bytToSign2, New SHA1Managed)
+            Dim signature2 = rsaProvider2.SignData(bytToSign2, New SHA1Managed)
             'check
             Dim rsaPublic = DirectCast(mycert.PublicKey.Key, RSACryptoServiceProvider)
             Dim sc As Boolean = rsaPublic.VerifyData(bytToSign2, New SHA1Managed, signature2)
@@ -180,8 +179,8 @@ Public Class NgcsDispacher
 
             'Create a parameter object to hold the public key information
             Dim param As RSAParameters = rsaPublic.ExportParameters(False)
-            Dim modulus As String = Convert.ToBase64String(param.Modulus.ToArray)
-            Dim exponent As String = Convert.ToBase64String(param.Exponent.ToArray)
+            Dim modulus As String = Convert.ToBase64String(param.Modulus)
+            Dim exponent As String = Convert.ToBase64String(param.Exponent)
 
             cxmlTextWriter.WriteStartElement("SignatureValue")
             cxmlTextWriter.WriteString(sign2)
@@ -249,7 +248,6 @@ Public Class NgcsDispacher
     End Function
 
     Public Function FindCertTEST(ByVal lawerID As String, FullPDFPath As String, SignDocPath As String, DocumentOriginNameWithoutExt As String, DocumentExtension As String)
-        Dim cNode As XmlNode
         Try
             If File.Exists(SignDocPath) Then
                 File.Delete(SignDocPath)
@@ -263,8 +261,8 @@ Public Class NgcsDispacher
         Dim cCerts As X509Certificate2Collection = cStore.Certificates
         Dim mycert As X509Certificate2 = Nothing
         Dim sha1Algorithm = New SHA1Managed()
-        Dim strToSign, sign As String
-        Dim crtptdprov As RSACryptoServiceProvider
+        Dim strToSign As String
+        Dim rsaProvider As RSACryptoServiceProvider
         Dim bytToSign(), signature() As Byte
 
         Dim cFileStr As FileStream
@@ -280,9 +278,9 @@ Public Class NgcsDispacher
             For Each cert As X509Certificate2 In cCerts
                 Try
                     If cert.Subject.Substring(cert.Subject.IndexOf("ID_") + 3, 9) <> lawerID Then Continue For
-                    crtptdprov = cert.PrivateKey
+                    rsaProvider = cert.PrivateKey
                     bytToSign = System.Text.Encoding.Default.GetBytes(strToSign)
-                    signature = crtptdprov.SignData(bytToSign, sha1Algorithm)
+                    signature = rsaProvider.SignData(bytToSign, sha1Algorithm)
                     mycert = cert
                     Exit For
                 Catch
@@ -336,10 +334,10 @@ Public Class NgcsDispacher
             strToSign2 = Convert.ToBase64String(cbytFile2)
 
             'sign
-            Dim crtptdprov2 As RSACryptoServiceProvider
-            crtptdprov2 = DirectCast(mycert.PrivateKey, RSACryptoServiceProvider)
+            Dim rsaProvider2 As RSACryptoServiceProvider
+            rsaProvider2 = DirectCast(mycert.PrivateKey, RSACryptoServiceProvider)
             Dim bytToSign2 = System.Text.Encoding.Default.GetBytes(strToSign2)
-            Dim signature2 = crtptdprov2.SignData(bytToSign2, New SHA1Managed)
+            Dim signature2 = rsaProvider2.SignData(bytToSign2, New SHA1Managed)
             'check
             Dim rsaPublic = DirectCast(mycert.PublicKey.Key, RSACryptoServiceProvider)
             Dim sc As Boolean = rsaPublic.VerifyData(bytToSign2, New SHA1Managed, signature2)
@@ -347,8 +345,8 @@ Public Class NgcsDispacher
 
             'Create a parameter object to hold the public key information
             Dim param As RSAParameters = rsaPublic.ExportParameters(False)
-            Dim modulus As String = Convert.ToBase64String(param.Modulus.ToArray)
-            Dim exponent As String = Convert.ToBase64String(param.Exponent.ToArray)
+            Dim modulus As String = Convert.ToBase64String(param.Modulus)
+            Dim exponent As String = Convert.ToBase64String(param.Exponent)
 
             cxmlTextWriter.WriteStartElement("SignatureValue")
             cxmlTextWriter.WriteString(sign2)
@@ -427,8 +425,6 @@ Public Class NgcsDispacher
     End Function
 
     Function GetSHA1Hash(ByVal pathName As String) As String
-        Dim sha1Hash As String = ""
-        Dim xsha1Hash As String = ""
         Dim hashValue() As Byte
         Dim stream As FileStream = Nothing
         Dim sha1Provider As New SHA1CryptoServiceProvider
@@ -436,10 +432,7 @@ Public Class NgcsDispacher
         hashValue = sha1Provider.ComputeHash(stream)
         stream.Close()
 
-        xsha1Hash = Convert.ToBase64String(hashValue)
-        sha1Hash = xsha1Hash
-
-        Return sha1Hash
+        Return Convert.ToBase64String(hashValue)
     End Function
 
 #End Region
@@ -464,11 +457,11 @@ Public Class NgcsDispacher
         Dim result As String
         Dim xmlDoc As System.Xml.XmlDocument = New System.Xml.XmlDocument()
 
-        Dim causeParties As New CasePartiesSI
-        causeParties.ClientCertificates.Add(certificate)
-        causeParties.CasePartiesSISetURL()
+        Dim caseParties As New CasePartiesSI
+        caseParties.ClientCertificates.Add(certificate)
+        caseParties.CasePartiesSISetURL()
 
-        result = causeParties.GetCaseParties(requestXML)
+        result = caseParties.GetCaseParties(requestXML)
         Try
             Try
                 xmlDoc.LoadXml(result)
