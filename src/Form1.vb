@@ -1,5 +1,3 @@
-Imports LorroDor.NGCSDispatcherTool
-
 Class Form1
     ''' <summary>
     ''' The designer's controls exist only after InitializeComponent, so any control setup must
