@@ -32,7 +32,7 @@ Public Class SystemTableSI
         ' HTTPS connection in the AppDomain uses it. It runs only on this synchronous path;
         ' the Begin and Async calls rely on whatever value is already in place.
         System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
-        ' Invoke needs Url to be set first, and the constructor does not set it. Call r or
+        ' Invoke needs Url to be set first, and the constructor does not set it. Call ResetUrl or
         ' SystemTableSISetURL before any request.
         Dim results() As Object = Me.Invoke("GetSystemTable", New Object() {message})
         ' The wrapped response holds a single GetSystemTableResult element, so the array
